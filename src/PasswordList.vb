@@ -11,15 +11,18 @@ Namespace Passwordstate
 
             Using conn As New OdbcConnection(ConfigurationManager.ConnectionStrings("Database").ConnectionString)
                 conn.Open()
-                Dim cmd As New OdbcCommand("DELETE FROM AccessRequests USING PasswordLists" &
-                    " WHERE AccessRequests.AccessRequestID = ? AND PasswordLists.PasswordListID = AccessRequests.PasswordListID" &
-                    " RETURNING AccessRequests.EmailAddress, PasswordLists.PasswordList", conn)
+                Dim cmd As New OdbcCommand("SELECT AccessRequests.EmailAddress, PasswordLists.PasswordList FROM AccessRequests" &
+                    " JOIN PasswordLists ON PasswordLists.PasswordListID = AccessRequests.PasswordListID WHERE AccessRequests.AccessRequestID = ?", conn)
                 cmd.Parameters.AddWithValue("AccessRequestID", AccessRequestID)
                 Using reader As OdbcDataReader = cmd.ExecuteReader()
                     If reader.Read() = False Then Return
                     EmailAddress = reader.GetString(0)
                     PasswordListName = reader.GetString(1)
                 End Using
+
+                cmd = New OdbcCommand("DELETE FROM AccessRequests WHERE AccessRequestID = ?", conn)
+                cmd.Parameters.AddWithValue("AccessRequestID", AccessRequestID)
+                cmd.ExecuteNonQuery()
             End Using
 
             If SendEmail = True Then
