@@ -18,7 +18,7 @@ if ! su postgres -c "psql -lqt" | grep -qw accessrequests; then
 fi
 
 # Stop what an earlier start left running, then start the mail server and the web host.
-[ -f "$run/nginx.pid" ] && nginx -c "$run/nginx.conf" -s stop 2> /dev/null || true
+pkill -f "nginx -c .*/.run/nginx.conf" || true
 pkill -f "maildev --ip 127.0.0.1" || true
 pkill -f fastcgi-mono-server4 || true
 sleep 1
