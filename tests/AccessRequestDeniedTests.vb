@@ -3,8 +3,9 @@ Public Class AccessRequestDeniedTests
 
     Const Site As String = "http://127.0.0.1:8080"
     Const Page As String = Site & "/passwords/shared/accessrequestdenied.aspx?AccessRequestID="
-    Const Database As String = "Driver={PostgreSQL Unicode};Server=127.0.0.1;Port=5432;Database=accessrequests;Uid=app;Pwd=app"
     Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", ".."))
+    Shared ReadOnly Settings As XElement() = XDocument.Load(Path.Combine(Root, "src", "web.config")).Descendants("add").ToArray()
+    Shared ReadOnly Database As String = Settings.First(Function(a) a.@name = "Database").@connectionString
 
     Private Shared Function Browser(ByVal signedIn As Boolean) As HttpClient
         Dim client As New HttpClient(New HttpClientHandler() With {.AllowAutoRedirect = False, .CookieContainer = New CookieContainer()})
@@ -42,7 +43,7 @@ Public Class AccessRequestDeniedTests
 
     <Fact>
     Public Sub SignedInVisitorGetsThePageWithTheSiteStylingAndReasonBox()
-        Dim styling As String = XDocument.Load(Path.Combine(Root, "src", "web.config")).Descendants("add").First(Function(a) a.@key = "CSSStyling").@value
+        Dim styling As String = Settings.First(Function(a) a.@key = "CSSStyling").@value
         Dim response As HttpResponseMessage = Browser(True).GetAsync(Page & "1").Result
         Dim html As String = response.Content.ReadAsStringAsync().Result
 
