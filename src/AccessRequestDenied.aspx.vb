@@ -20,8 +20,7 @@ Inherits System.Web.UI.Page
         PasswordList.DeleteAccessRequest( Request.QueryString("AccessRequestID"), True, AccessDeniedNotes.Text)
 
         ' Close the window callback
-        Dim sb As String = "Close_Window('');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "CloseWindow", sb.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "CloseWindow", "Close_Window('');", True)
 
     End Sub
 
