@@ -192,10 +192,8 @@ Namespace ASP
             AccessDeniedNotes = notes
             notes.ApplyStyleSheetSkin(Me)
             notes.ID = "AccessDeniedNotes"
-            Dim size As New Unit(500.0, UnitType.Pixel)
-            notes.Width = size
-            size = New Unit(120.0, UnitType.Pixel)
-            notes.Height = size
+            notes.Width = New Unit(500.0, UnitType.Pixel)
+            notes.Height = New Unit(120.0, UnitType.Pixel)
             notes.MaxLength = 8000
             notes.TextMode = TextBoxMode.MultiLine
             notes.Rows = 3
